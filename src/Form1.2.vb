@@ -4,8 +4,8 @@ Imports System.Math
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private ind() As Integer
-    Private w() As Double
+    Private ind(66) As Integer
+    Private w(66) As Double
     Private DispMin, DispMax, ShrMin, ShrMax, MomMin, MomMax As Single
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
@@ -20,7 +20,7 @@ Partial Public Class Form1
         Form5.Show()
     End Sub
 
-    Private Sub DesignElement()
+    Friend Sub DesignElement()
         gf.Clear(Color.White)
         gf.DrawLine(Pens.Black, 20, 50, 596, 50)
         For i As Integer = 1 To 33

@@ -52,7 +52,7 @@ Partial Public Class Form1
         Dim drw As System.IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(FilePath, False, System.Text.Encoding.Default)
         ' Hour is space-padded and minute zero-padded to two characters. Weekday gives 1 to 7, so
         ' wday is read at 0 to 6.
-        drw.WriteLine("% CBeam LaTeX output at " + VB.Right(" " + CStr(Hour(cbeamdate)), 2) + ":" + VB.Right("0" + CStr(Minute(cbeamdate)), 2) + " of " + CStr(Year(cbeamdate)) + "/" + CStr(Month(cbeamdate)) + "/" + CStr(Day(cbeamdate)) + " (" + wday(Weekday(cbeamdate) - 1) + "day)")
+        drw.WriteLine("% CBeam LaTeX output at " + VB.Right(" " + CStr(Hour(cbeamdate)), 2) + ":" + VB.Right("0" + CStr(Minute(cbeamdate)), 2) + " of " + CStr(Year(cbeamdate)) + "/" + CStr(Month(cbeamdate)) + "/" + CStr(VB.Day(cbeamdate)) + " (" + wday(Weekday(cbeamdate) - 1) + "day)")
         drw.WriteLine("% Displacement and BCs")
         drw.WriteLine("\unitlength=.2mm")
         drw.WriteLine("\begin{picture}(" + CStr(PictureBox2.Width) + "," + CStr(PictureBox2.Height) + ")(0,-100)")
@@ -60,7 +60,7 @@ Partial Public Class Form1
         ' LaTeX for moment
         FilePath = CurrentPath + "\CBmom.tex"
         Dim momf As System.IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(FilePath, False, System.Text.Encoding.Default)
-        momf.WriteLine("% CBeam LaTeX output at " + VB.Right(" " + CStr(Hour(cbeamdate)), 2) + ":" + VB.Right("0" + CStr(Minute(cbeamdate)), 2) + " of " + CStr(Year(cbeamdate)) + "/" + CStr(Month(cbeamdate)) + "/" + CStr(Day(cbeamdate)) + " (" + wday(Weekday(cbeamdate) - 1) + "day)")
+        momf.WriteLine("% CBeam LaTeX output at " + VB.Right(" " + CStr(Hour(cbeamdate)), 2) + ":" + VB.Right("0" + CStr(Minute(cbeamdate)), 2) + " of " + CStr(Year(cbeamdate)) + "/" + CStr(Month(cbeamdate)) + "/" + CStr(VB.Day(cbeamdate)) + " (" + wday(Weekday(cbeamdate) - 1) + "day)")
         momf.WriteLine("% Moment")
         momf.WriteLine("\unitlength=.2mm")
         ' The moment and shear pictures declare half the box height, unlike the displacement
@@ -70,7 +70,7 @@ Partial Public Class Form1
         ' LaTeX for shear
         FilePath = CurrentPath + "\CBshr.tex"
         Dim shrf As System.IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(FilePath, False, System.Text.Encoding.Default)
-        shrf.WriteLine("% CBeam LaTeX output at " + VB.Right(" " + CStr(Hour(cbeamdate)), 2) + ":" + VB.Right("0" + CStr(Minute(cbeamdate)), 2) + " of " + CStr(Year(cbeamdate)) + "/" + CStr(Month(cbeamdate)) + "/" + CStr(Day(cbeamdate)) + " (" + wday(Weekday(cbeamdate) - 1) + "day)")
+        shrf.WriteLine("% CBeam LaTeX output at " + VB.Right(" " + CStr(Hour(cbeamdate)), 2) + ":" + VB.Right("0" + CStr(Minute(cbeamdate)), 2) + " of " + CStr(Year(cbeamdate)) + "/" + CStr(Month(cbeamdate)) + "/" + CStr(VB.Day(cbeamdate)) + " (" + wday(Weekday(cbeamdate) - 1) + "day)")
         shrf.WriteLine("% Shear")
         shrf.WriteLine("\unitlength=.2mm")
         shrf.WriteLine("\begin{picture}(" + CStr(PictureBox4.Width) + "," + CStr(PictureBox4.Height / 2) + ")(0,-100)")

@@ -149,7 +149,9 @@ Partial Public Class Form1
         End If
         Return dataall
     End Function
-    Private Sub Label10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label10.Click
+    Private Sub Label10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label10.Click, PictureBox5.Click, PictureBox6.Click, PictureBox7.Click, PictureBox8.Click, PictureBox9.Click,
+        PictureBox10.Click, PictureBox11.Click, PictureBox12.Click, PictureBox13.Click, PictureBox14.Click, PictureBox15.Click, PictureBox16.Click,
+        PictureBox17.Click, PictureBox18.Click
         Form7.Show()
         If Japanese = False Then
             gg.DrawString("Data and results analyzed last will be saved onto the file;", aFont, Brushes.Black, 60, 30)
@@ -157,7 +159,7 @@ Partial Public Class Form1
             gg.DrawString("データと解析結果は次のファイルに保存されます。", jFont, Brushes.Black, 60, 30)
         End If
         Dim pdirectory As String = ""
-        Dim filename As String = CurrentPath & "\CBeam.csv"
+        Dim filename As String = CurrentPath & "\CntBeam.csv"
         Dim islash As Integer
         ' Paths longer than 60 characters are split after the last backslash within the first 60
         ' and drawn on two lines. If there is none, the directory line is empty and the whole path
@@ -471,9 +473,10 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Double-clicking the second picture acts as Button1 only while Button3 is enabled.
+    ''' Double-clicking the deflection, moment or shear picture acts as Button1 only while Button3
+    ''' is enabled.
     ''' </summary>
-    Private Sub PictureBox2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.DoubleClick
+    Private Sub PictureBox2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.DoubleClick, PictureBox3.DoubleClick, PictureBox4.DoubleClick
         If Button3.Enabled = False Then Exit Sub
         Call Button1_Click(sender, e)
     End Sub

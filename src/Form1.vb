@@ -50,7 +50,7 @@ Partial Public Class Form1
     Friend WithEvents PictureBox18 As System.Windows.Forms.PictureBox
     Friend WithEvents Button9 As System.Windows.Forms.Button
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' This is the process working directory, not the executable's folder, so CBeam.ini is read
         ' and written wherever the program was started from.
         ProgramPath = Directory.GetCurrentDirectory()
@@ -138,14 +138,14 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Form1_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Form1_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' IniFile is called before End because End stops the program at once, and later closing
         ' code would not run.
         IniFile()
         End
     End Sub
 
-    Private Sub Form1_DragEnter(sender As System.Object, e As System.Windows.Forms.DragEventArgs)
+    Private Sub Form1_DragEnter(sender As System.Object, e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             Dim datalst As Object = e.Data.GetData(DataFormats.FileDrop)
             ' Only the first dropped file is checked. The extension test ignores case, so ".CBM"
@@ -160,7 +160,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Form1_DragDrop(sender As System.Object, e As System.Windows.Forms.DragEventArgs)
+    Private Sub Form1_DragDrop(sender As System.Object, e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         Dim datalst As Object = e.Data.GetData(DataFormats.FileDrop)
         Dim file As String = datalst(0)
 
