@@ -278,7 +278,7 @@ Partial Class Form1
         '
         Me.Label12.Location = New System.Drawing.Point(628, 200)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(66, 40)
+        Me.Label12.Size = New System.Drawing.Size(66, 56)
         Me.Label12.Visible = False
         Me.Label12.Text = ""
         '
@@ -286,7 +286,7 @@ Partial Class Form1
         '
         Me.Label13.Location = New System.Drawing.Point(628, 320)
         Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(66, 40)
+        Me.Label13.Size = New System.Drawing.Size(66, 56)
         Me.Label13.Visible = False
         Me.Label13.Text = ""
         '
@@ -294,7 +294,7 @@ Partial Class Form1
         '
         Me.Label14.Location = New System.Drawing.Point(628, 540)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(66, 40)
+        Me.Label14.Size = New System.Drawing.Size(66, 56)
         Me.Label14.Visible = False
         Me.Label14.Text = ""
         '

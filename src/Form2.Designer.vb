@@ -105,7 +105,7 @@ Partial Class Form2
         '
         'Form2
         '
-        Me.ClientSize = New System.Drawing.Size(284, 190)
+        Me.ClientSize = New System.Drawing.Size(284, 200)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.NumericUpDown1)
         Me.Controls.Add(Me.CheckBox1)
@@ -118,6 +118,8 @@ Partial Class Form2
         Me.Controls.Add(Me.Label3)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "Form2"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(720, 60)
         Me.Text = "Supports"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -97,7 +97,7 @@ Partial Class Form3
         '
         'Form3
         '
-        Me.ClientSize = New System.Drawing.Size(284, 150)
+        Me.ClientSize = New System.Drawing.Size(284, 160)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.NumericUpDown1)
         Me.Controls.Add(Me.Label2)
@@ -109,6 +109,8 @@ Partial Class Form3
         Me.Controls.Add(Me.Label4)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "Form3"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(720, 60)
         Me.Text = "Nodal loads"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -81,6 +81,8 @@ Partial Class Form4
         Me.Controls.Add(Me.Button2)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "Form4"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(720, 60)
         Me.Text = "Distributed load"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -7,10 +7,12 @@ Public Class Form4
             Button1.Text = "設定" : Button2.Text = "閉じる"
         End If
         NumericUpDown1.Value = Math.Min(CurrentNode, 32)
+        ' Joined only now, as the designer's setting of Minimum already changes the value.
+        AddHandler NumericUpDown1.ValueChanged, AddressOf NumericUpDown1_ValueChanged
         NumericUpDown1_ValueChanged(sender, e)
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
+    Private Sub NumericUpDown1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim n As Integer = NumericUpDown1.Value
         SetNode(0, CurrentNode) : SetNode(1, n) : CurrentNode = n
         TextBox1.Text = Fd(n)

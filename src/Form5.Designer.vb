@@ -91,6 +91,8 @@ Partial Class Form5
         Me.Controls.Add(Me.Label3)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "Form5"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(720, 60)
         Me.Text = "Rigidity ratio"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -37,6 +37,8 @@ Partial Class Form6
         Me.ClientSize = New System.Drawing.Size(520, 560)
         Me.Controls.Add(Me.TextBox1)
         Me.Name = "Form6"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(720, 300)
         Me.Text = "Stresses"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -26,23 +26,25 @@ Partial Class Form7
         '
         Me.Label1.Location = New System.Drawing.Point(12, 12)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(276, 40)
+        Me.Label1.Size = New System.Drawing.Size(356, 44)
         Me.Label1.Text = ""
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(112, 64)
+        Me.Button1.Location = New System.Drawing.Point(152, 64)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(75, 23)
         Me.Button1.Text = "Close"
         '
         'Form7
         '
-        Me.ClientSize = New System.Drawing.Size(300, 100)
+        Me.ClientSize = New System.Drawing.Size(380, 100)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Button1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "Form7"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(720, 60)
         Me.Text = "CBeam"
         Me.ResumeLayout(False)
         Me.PerformLayout()

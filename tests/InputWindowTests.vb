@@ -44,8 +44,8 @@ Public Class InputWindowTests
     Public Sub LoadsWindowSetsLoadsAndRefusesAMomentWhereTheRotationIsFixed()
         Ui.Run(Sub()
                    Reset()
-                   Iessbc(40) = 1
-                   Dim m = Edit(Ui.Forms.Form1.Button4, Function() Ui.Forms.Form3, {"NumericUpDown1", 17, "TextBox1", "1"},
+                   Iessbc(40) = 1 : CurrentNode = 17
+                   Dim m = Edit(Ui.Forms.Form1.Button4, Function() Ui.Forms.Form3, {"TextBox1", "1"},
                                 {"NumericUpDown1", 19, "TextBox2", "-2"}, {"NumericUpDown1", 20, "TextBox2", "-2"})
                    Assert.Equal({"", "", "No moment where the rotation is fixed or at a hinge."}, m)
                    Assert.Equal({1, 0, -2, 0}, {Fc(0, 17), Fc(1, 17), Fc(1, 19), Fc(1, 20)})

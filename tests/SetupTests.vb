@@ -14,6 +14,7 @@ Public Class SetupTests
                    f.Button8.PerformClick()
                    Assert.Equal({1, 2.5, -1, 1, 3, 2, -1.5, 1}, {Iessbc(1), Fc(0, 5), Fc(1, 6), Hinged(10), Spring(20), Rbr(7), Fd(8), Rbr(8)})
                    Assert.Equal("The file `CBeam' was loaded.", f.Label9.Text)
+                   Assert.Equal({2.5, 1, 1.5, 2}, {FMax, MMax, DMax, RbrMax})
                End Sub)
         Assert.Equal(262, IO.File.ReadAllLines(file).Length)
     End Sub
