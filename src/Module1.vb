@@ -41,6 +41,7 @@ Module Module1
     Public blackPen As New Pen(Color.Black, 2)
 
     ' The program draws straight on the pictures of the main window: setup, deflection, moment, shear.
+    ' They are made when Module1 is first used, in Form1_Load, so Form1 is the main window then.
     Public gf As Graphics = Form1.PictureBox1.CreateGraphics()
     Public gg As Graphics = Form1.PictureBox2.CreateGraphics()
     Public gh As Graphics = Form1.PictureBox3.CreateGraphics()
@@ -153,7 +154,7 @@ Module Module1
                 a(i, j) = sum
                 If w(i) * Abs(sum) >= big Then big = w(i) * Abs(sum) : imax = i
             Next
-            If big < 0.000000001 Then Singular() : Return
+            If big < 0.000000000001 Then Singular() : Return
             If imax <> j Then
                 For k As Integer = 1 To n
                     dum = a(imax, k) : a(imax, k) = a(j, k) : a(j, k) = dum

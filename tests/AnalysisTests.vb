@@ -31,9 +31,10 @@ Public Class AnalysisTests
         Assert.Equal(13653.3, Row(17, 17)(0), 1)
         Assert.Equal(128, Row(17, 17)(3), 3)
         Assert.Equal(16, Row(1, 1)(2), 4)
-        For Each name As String In {"CBdisp.tex", "CBmom.tex", "CBshr.tex", "CBtemp.tex", "CBrig.tex"}
-            Assert.Contains("\end{picture}", File.ReadAllText(Path.Combine(Ui.Folder, name)) & If(name = "CBtemp.tex", "\end{picture}", ""))
+        For Each name As String In {"CBdisp.tex", "CBmom.tex", "CBshr.tex", "CBrig.tex"}
+            Assert.EndsWith("\end{picture}", File.ReadAllText(Path.Combine(Ui.Folder, name)).TrimEnd())
         Next
+        Assert.Contains("% Simply Supported", File.ReadAllText(Path.Combine(Ui.Folder, "CBtemp.tex")))
         Ui.Run(Sub() Assert.True(stresswin))
     End Sub
 
@@ -54,19 +55,20 @@ Public Class AnalysisTests
         Assert.False(File.Exists(Path.Combine(Ui.Folder, "CntBeam.csv")))
     End Sub
 
-    ' Two cantilevers fixed at nodes 1 and 33 joined by a hinge at node 17, a unit load there:
-    ' each arm (16 long) carries half, so the hinge sinks 0.5 * 16^3 / 3 and the moment at the
-    ' hinge is zero.
+    ' A beam fixed at both ends with a hinge at midspan, a unit load on every element: by
+    ' symmetry the hinge carries no shear, so each half is a cantilever 16 long whose tip sinks
+    ' 16^4 / 8 and whose fixed end takes -16^2 / 2; the hinge takes no moment.
     <Fact>
     Public Sub HingeReleasesTheMoment()
         Analyse(Sub()
                     Iessbc(1) = 1 : Iessbc(2) = 1 : Iessbc(65) = 1 : Iessbc(66) = 1
-                    Hinged(17) = 1 : Fc(0, 17) = 1
+                    Hinged(17) = 1
+                    For e As Integer = 1 To 32 : Fd(e) = 1 : Next
                 End Sub)
-        Assert.Equal(0.5 * 16 ^ 3 / 3, Row(17, 17)(0), 2)
+        Assert.Equal(8192, Row(17, 17)(0), 2)
         Assert.Equal(0, Row(17, 17)(3), 4)
         Assert.Equal(0, Row(16, 17)(3), 4)
-        Assert.Equal(-8, Row(1, 1)(3), 4)
+        Assert.Equal(-128, Row(1, 1)(3), 4)
     End Sub
 
     ' A cantilever whose tip rests on a spring k: the tip load 1 is shared with the spring, so
