@@ -12,7 +12,7 @@ Public Class AnalysisTests
         Return Nothing
     End Function
 
-    Private Shared Sub Analyse(ByVal model As Action)
+    Friend Shared Sub Analyse(ByVal model As Action)
         Ui.Run(Sub()
                    Ui.Raise(Ui.Forms.Form1.Label4, "DoubleClick", EventArgs.Empty)
                    File.Delete(Path.Combine(Ui.Folder, "CntBeam.csv"))
@@ -22,12 +22,14 @@ Public Class AnalysisTests
                End Sub)
     End Sub
 
+    Friend Shared Sub SimplySupportedUnderUniformLoad()
+        Iessbc(1) = 1 : Iessbc(65) = 1
+        For e As Integer = 1 To 32 : Fd(e) = 1 : Next
+    End Sub
+
     <Fact>
     Public Sub SimplySupportedBeamUnderUniformLoad()
-        Analyse(Sub()
-                    Iessbc(1) = 1 : Iessbc(65) = 1
-                    For e As Integer = 1 To 32 : Fd(e) = 1 : Next
-                End Sub)
+        Analyse(AddressOf SimplySupportedUnderUniformLoad)
         Assert.Equal(13653.3, Row(17, 17)(0), 1)
         Assert.Equal(128, Row(17, 17)(3), 3)
         Assert.Equal(16, Row(1, 1)(2), 4)

@@ -1,18 +1,10 @@
 ''' <summary>After an analysis: the stress window and the readouts on the diagrams.</summary>
 Public Class ResultTests
 
-    Private Shared Sub AnalyseSimplySupportedBeam()
-        Dim f As CBeam.Form1 = Ui.Forms.Form1
-        Ui.Raise(f.Label4, "DoubleClick", EventArgs.Empty)
-        Iessbc(1) = 1 : Iessbc(65) = 1
-        For e As Integer = 1 To 32 : Fd(e) = 1 : Next
-        f.Button1.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub StressWindowListsEveryNodeAndClosesWithASetupButton()
+        AnalysisTests.Analyse(AddressOf AnalysisTests.SimplySupportedUnderUniformLoad)
         Ui.Run(Sub()
-                   AnalyseSimplySupportedBeam()
                    Dim rows = Ui.Forms.Form6.TextBox1.Lines.Skip(1).Where(Function(l) l <> "").Select(Function(l) l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(v) Val(v)).ToArray()).ToArray()
                    Assert.Equal(33, rows.Length)
                    Assert.Equal(0, rows(0)(1), 6)
@@ -29,8 +21,8 @@ Public Class ResultTests
     ' Node 17 is at x = 308.
     <Fact>
     Public Sub ClickOnADiagramReadsTheNearestNode()
+        AnalysisTests.Analyse(AddressOf AnalysisTests.SimplySupportedUnderUniformLoad)
         Ui.Run(Sub()
-                   AnalyseSimplySupportedBeam()
                    Dim f As CBeam.Form1 = Ui.Forms.Form1
                    For Each p As PictureBox In {f.PictureBox2, f.PictureBox3, f.PictureBox4}
                        Ui.Raise(p, "MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 305, 50, 0))

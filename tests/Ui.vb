@@ -3,8 +3,8 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs the program as its users start it, through My.Application, on a thread of its own, in a
-''' fresh folder, and lets the tests act on it there. Message boxes are answered by closing them;
-''' their captions are kept in Captions.
+''' fresh folder, and lets the tests act on it there. Message boxes and file dialogs are answered
+''' with their default button; their captions are kept in Captions.
 ''' </summary>
 Friend Class Ui
     Friend Shared ReadOnly Captions As New List(Of String)
