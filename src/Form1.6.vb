@@ -6,14 +6,12 @@ Partial Public Class Form1
     ''' picture and the double-clicks that analyse. Closing the input window calls ActivateAllButtons.
     ''' </summary>
     Friend Sub DeActivateAllButtons()
-        For Each b As Button In {Button1, Button2, Button3, Button4, Button5, Button6, Button7, Button8, Button9}
-            b.Enabled = False
-        Next
+        ActivateAllButtons(False)
     End Sub
 
-    Friend Sub ActivateAllButtons()
+    Friend Sub ActivateAllButtons(Optional ByVal active As Boolean = True)
         For Each b As Button In {Button1, Button2, Button3, Button4, Button5, Button6, Button7, Button8, Button9}
-            b.Enabled = True
+            b.Enabled = active
         Next
     End Sub
 
