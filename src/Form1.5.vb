@@ -40,21 +40,21 @@ Partial Public Class Form1
         ' The record order here must match GetData exactly: 66 support flags, then four values for
         ' each of the 33 nodes, then two for each of the 32 elements, 262 lines in all. Nothing in
         ' the file marks where a section ends, so one extra or missing line shifts every later
-        ' value.
+        ' value. Numbers are written in the invariant culture, with a decimal point, as Val reads them.
         For i = 1 To 66
             tw.WriteLine(Iessbc(i))
         Next
 
         For i = 1 To 33
-            tw.WriteLine(Fc(0, i))
-            tw.WriteLine(Fc(1, i))
+            tw.WriteLine(Fc(0, i).ToString(Globalization.CultureInfo.InvariantCulture))
+            tw.WriteLine(Fc(1, i).ToString(Globalization.CultureInfo.InvariantCulture))
             tw.WriteLine(Hinged(i))
-            tw.WriteLine(Spring(i))
+            tw.WriteLine(Spring(i).ToString(Globalization.CultureInfo.InvariantCulture))
         Next
 
         For i = 1 To 32
-            tw.WriteLine(Rbr(i))
-            tw.WriteLine(Fd(i))
+            tw.WriteLine(Rbr(i).ToString(Globalization.CultureInfo.InvariantCulture))
+            tw.WriteLine(Fd(i).ToString(Globalization.CultureInfo.InvariantCulture))
         Next
 
         tw.Close()

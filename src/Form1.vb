@@ -56,14 +56,15 @@ Partial Public Class Form1
         ProgramPath = Directory.GetCurrentDirectory()
         Japanese = False
         ShowToolTip = True
+        Dim tr As System.IO.TextReader = Nothing
         Try
             ' CBeam.ini is read line by line in the order IniFile writes it: tooltip flag, last
             ' folder, Left, Top, then an optional "Japanese" line. A missing file or a non-numeric
-            ' position throws, and the Catch falls back to defaults.
+            ' position throws, and the Catch closes the file and falls back to defaults.
             Dim infile As String = ProgramPath + "\CBeam.ini"
             Dim line As String
 
-            Dim tr As System.IO.TextReader = My.Computer.FileSystem.OpenTextFileReader(infile, System.Text.Encoding.Default)
+            tr = My.Computer.FileSystem.OpenTextFileReader(infile, System.Text.Encoding.Default)
             line = tr.ReadLine
             ' Any first line other than exactly "ShowToolTip", including an empty file, turns
             ' tooltips off.
@@ -85,6 +86,7 @@ Partial Public Class Form1
                 Me.Top = 5
             End If
         Catch ex As Exception
+            If tr IsNot Nothing Then tr.Close()
             CurrentPath = ProgramPath
             Me.Left = 10
             Me.Top = 5

@@ -19,7 +19,7 @@ Public Class Form2
         CheckBox1.Checked = Iessbc(2 * n - 1) <> 0
         CheckBox2.Checked = Iessbc(2 * n) <> 0
         CheckBox3.Checked = Hinged(n) <> 0
-        TextBox1.Text = Spring(n)
+        TextBox1.Text = Spring(n).ToString(Globalization.CultureInfo.InvariantCulture)
         Label3.Text = ""
     End Sub
 

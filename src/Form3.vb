@@ -15,8 +15,8 @@ Public Class Form3
     Private Sub NumericUpDown1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim n As Integer = NumericUpDown1.Value
         SetNode(0, CurrentNode) : SetNode(1, n) : CurrentNode = n
-        TextBox1.Text = Fc(0, n)
-        TextBox2.Text = Fc(1, n)
+        TextBox1.Text = Fc(0, n).ToString(Globalization.CultureInfo.InvariantCulture)
+        TextBox2.Text = Fc(1, n).ToString(Globalization.CultureInfo.InvariantCulture)
         Label4.Text = ""
     End Sub
 

@@ -15,7 +15,7 @@ Public Class Form4
     Private Sub NumericUpDown1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim n As Integer = NumericUpDown1.Value
         SetNode(0, CurrentNode) : SetNode(1, n) : CurrentNode = n
-        TextBox1.Text = Fd(n)
+        TextBox1.Text = Fd(n).ToString(Globalization.CultureInfo.InvariantCulture)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -15,7 +15,7 @@ Public Class Form5
     Private Sub NumericUpDown1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim n As Integer = NumericUpDown1.Value
         SetNode(0, CurrentNode) : SetNode(1, n) : CurrentNode = n
-        TextBox1.Text = Rbr(n)
+        TextBox1.Text = Rbr(n).ToString(Globalization.CultureInfo.InvariantCulture)
         Label3.Text = ""
     End Sub
 

@@ -47,14 +47,14 @@ Module Module1
     Public gh As Graphics = Form1.PictureBox3.CreateGraphics()
     Public gp As Graphics = Form1.PictureBox4.CreateGraphics()
 
-    ''' <summary>A coordinate of a LaTeX picture as text.</summary>
+    ''' <summary>A coordinate of a LaTeX picture as text, with a decimal point whatever the culture.</summary>
     Public Function Qx(ByVal v As Single) As String
-        Return CStr(v)
+        Return v.ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>A coordinate of the moment and shear pictures, declared at half height, as text.</summary>
     Public Function Qy(ByVal v As Single) As String
-        Return CStr(v / 2)
+        Return (v / 2).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
 #Region "Solver"

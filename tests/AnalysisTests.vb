@@ -41,6 +41,16 @@ Public Class AnalysisTests
     End Sub
 
     <Fact>
+    Public Sub LatexCoordinatesKeepADecimalPointUnderADecimalComma()
+        Ui.RunWithDecimalComma(Sub() Analyse(AddressOf SimplySupportedUnderUniformLoad))
+        For Each name As String In {"CBdisp.tex", "CBmom.tex"}
+            For Each line As String In File.ReadAllLines(Path.Combine(Ui.Folder, name)).Where(Function(l) l.StartsWith("\path"))
+                Assert.Equal(line.Count(Function(c) c = "("c), line.Count(Function(c) c = ","c))
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub CantileverWithTipLoad()
         Analyse(Sub()
                     Iessbc(1) = 1 : Iessbc(2) = 1

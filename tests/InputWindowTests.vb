@@ -54,9 +54,10 @@ Public Class InputWindowTests
 
     <Fact>
     Public Sub DistributedLoadWindowSetsElements()
-        Ui.Run(Sub()
+        Ui.RunWithDecimalComma(Sub()
                    Reset()
-                   Edit(Ui.Forms.Form1.Button5, Function() Ui.Forms.Form4, {"NumericUpDown1", 3, "TextBox1", "1.5"}, {"NumericUpDown1", 32, "TextBox1", "-1"})
+                   ' Element 3 is shown again and set unchanged.
+                   Edit(Ui.Forms.Form1.Button5, Function() Ui.Forms.Form4, {"NumericUpDown1", 3, "TextBox1", "1.5"}, {"NumericUpDown1", 32, "TextBox1", "-1"}, {"NumericUpDown1", 3})
                    Assert.Equal({1.5, -1, 0}, {Fd(3), Fd(32), Fd(4)})
                End Sub)
     End Sub

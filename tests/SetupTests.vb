@@ -4,7 +4,7 @@ Public Class SetupTests
     <Fact>
     Public Sub SavedModelLoadsBackTheSame()
         Dim file As String = Path.Combine(Ui.Folder, "CBeam.cbm")
-        Ui.Run(Sub()
+        Ui.RunWithDecimalComma(Sub()
                    Dim f As CBeam.Form1 = Ui.Forms.Form1
                    IO.File.Delete(file)
                    Ui.Raise(f.Label4, "DoubleClick", EventArgs.Empty)

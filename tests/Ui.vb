@@ -25,6 +25,19 @@ Friend Class Ui
         program.Invoke(body)
     End Sub
 
+    ''' <summary>Run, with the decimal comma of a German system in the program's culture.</summary>
+    Friend Shared Sub RunWithDecimalComma(ByVal body As Action)
+        Run(Sub()
+                Dim culture As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
+                Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                Try
+                    body()
+                Finally
+                    Thread.CurrentThread.CurrentCulture = culture
+                End Try
+            End Sub)
+    End Sub
+
     Private Shared Sub Start()
         Environment.CurrentDirectory = Folder
         Dim ready As New ManualResetEvent(False)
