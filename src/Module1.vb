@@ -54,7 +54,7 @@ Module Module1
 
     ''' <summary>A coordinate of the moment and shear pictures, declared at half height, as text.</summary>
     Public Function Qy(ByVal v As Single) As String
-        Return (v / 2).ToString(Globalization.CultureInfo.InvariantCulture)
+        Return Qx(v / 2)
     End Function
 
 #Region "Solver"
