@@ -1,6 +1,6 @@
 Imports System
 Imports System.Math
-Imports System.IO 'SS.11
+Imports System.IO
 Imports System.Drawing
 
 
@@ -8,40 +8,39 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    'TS.28.2
     ''' <summary>
     ''' Draw the structure schematics 
     ''' </summary>
     Private Sub DrawStructure()
 
-        Dim fileName As String 'TS.3.1
+        Dim fileName As String
         fileName = CurrentPath & "\" & "CBtemp.tex"
         ' False overwrites the file on each call. CBtemp.tex gets no picture environment of its
         ' own.
-        Dim fw As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(fileName, False, System.Text.Encoding.Default) 'TS.3.1
+        Dim fw As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(fileName, False, System.Text.Encoding.Default)
 
-        fw.WriteLine("% Structure and BC")        'TS.11.1, TS.27.3
+        fw.WriteLine("% Structure and BC")
 
-        fileName = CurrentPath & "\" & "CBrig.tex"       'TS.3.1
-        Dim fs As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(fileName, False, System.Text.Encoding.Default) 'TS.3.1
+        fileName = CurrentPath & "\" & "CBrig.tex"
+        Dim fs As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(fileName, False, System.Text.Encoding.Default)
 
-        fs.WriteLine("% Bending Rigidity")        'TS.11.1, TS.27.3
+        fs.WriteLine("% Bending Rigidity")
         ' This must come before \begin{picture} so the picture size is read in these units.
-        fs.WriteLine("\unitlength=.2mm")             'TS.5.4 - TS.5.6
+        fs.WriteLine("\unitlength=.2mm")
         ' The picture runs from y=-20 to 0 and is as wide as PictureBox2.
-        fs.WriteLine("\begin{picture}(" & PictureBox2.Width & ",20)(0,-20)") 'TS.5.1, TS.5.2
-        fs.WriteLine("\put(-10," & -14 & "){\scriptsize $EI$}%") 'TS.5.3 - TS.5.5 
+        fs.WriteLine("\begin{picture}(" & PictureBox2.Width & ",20)(0,-20)")
+        fs.WriteLine("\put(-10," & -14 & "){\scriptsize $EI$}%")
 
         Dim start As Single = 20
-        Dim y As Single = 50  'SG.3.3
+        Dim y As Single = 50
 
         ' Clears the whole surface so the previous drawing is gone before redrawing.
-        gg.Clear(Color.Aquamarine)               'TS.6.3
+        gg.Clear(Color.Aquamarine)
         ' The beam runs over 32 segments of 18 from x=20 to 596. It is drawn before the symbols so
         ' they overlay it.
-        gg.DrawLine(Pens.Black, start, y, 32 * 18 + start, y) 'TS.2.1, TS.12.1, TS.12.2
+        gg.DrawLine(Pens.Black, start, y, 32 * 18 + start, y)
         ' Screen y grows downward and LaTeX y upward, so every y written to the file is negated.
-        fw.WriteLine("\path(" & Qx(start) & "," & Qx(-y) & ")(" & Qx(32 * 18 + start) & "," & Qx(-y) & ")%") 'TS.2.3
+        fw.WriteLine("\path(" & Qx(start) & "," & Qx(-y) & ")(" & Qx(32 * 18 + start) & "," & Qx(-y) & ")%")
 
         Dim Iend As Integer = 0
         Dim Istart As Integer = 0
@@ -51,7 +50,7 @@ Partial Public Class Form1
         For k As Integer = 1 To 33
             ' Example: k=3 uses flags 5 and 6.
             i = 2 * (k - 1) + 1
-            Dim x0 As Single = start + (k - 1) * 18  'SG.3.3
+            Dim x0 As Single = start + (k - 1) * 18
             Dim y0 As Single = y
 
             ' Iessbc holds two flags per node, at i and i+1. Only i set gives a simple support,
@@ -61,24 +60,24 @@ Partial Public Class Form1
                 Case Is <> 0
                     If Iessbc(i + 1) = 0 Then
 
-                        fw.WriteLine("% Simply Supported")             'TS.11.1, TS.27.3
-                        gg.DrawLine(Pens.Black, x0, y0, x0 - 4, y0 + 8)   'TS.4.4 
+                        fw.WriteLine("% Simply Supported")
+                        gg.DrawLine(Pens.Black, x0, y0, x0 - 4, y0 + 8)
 
-                        gg.DrawLine(Pens.Black, x0 - 4, y0 + 8, x0 + 4, y0 + 8) 'TS.4.4 
+                        gg.DrawLine(Pens.Black, x0 - 4, y0 + 8, x0 + 4, y0 + 8)
 
-                        gg.DrawLine(Pens.Black, x0, y0, x0 + 4, y0 + 8)        'TS.4.4
-                        fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0) & ")(" & Qx(x0 - 4) & "," & Qx(-y0 - 8) & ")%")        'TS.2.3
+                        gg.DrawLine(Pens.Black, x0, y0, x0 + 4, y0 + 8)
+                        fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0) & ")(" & Qx(x0 - 4) & "," & Qx(-y0 - 8) & ")%")
 
-                        fw.WriteLine("\path(" & Qx(x0 - 4) & "," & Qx(-y0 - 8) & ")(" & Qx(x0 + 4) & "," & Qx(-y0 - 8) & ")%")         'TS.2.3
-                        fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0) & ")(" & Qx(x0 + 4) & "," & Qx(-y0 - 8) & ")%")          'TS.2.3
+                        fw.WriteLine("\path(" & Qx(x0 - 4) & "," & Qx(-y0 - 8) & ")(" & Qx(x0 + 4) & "," & Qx(-y0 - 8) & ")%")
+                        fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0) & ")(" & Qx(x0 + 4) & "," & Qx(-y0 - 8) & ")%")
 
                         ' Iend is 0 until the first support is met. It is then 1 after a simple
                         ' support, 2 after a fixed end and 3 after a rotation-fixed support. Every
                         ' simple support after the first gets its ground line here.
                         If Iend <> 0 Then
                             'End support
-                            gg.DrawLine(Pens.Black, x0 - 4, y0 + 12, x0 + 4, y0 + 12) 'TS.4.5
-                            fw.WriteLine("\path(" & Qx(x0 - 4) & "," & Qx(-y0 - 12) & ")(" & Qx(x0 + 4) & "," & Qx(-y0 - 12) & ")%") 'TS.2.3
+                            gg.DrawLine(Pens.Black, x0 - 4, y0 + 12, x0 + 4, y0 + 12)
+                            fw.WriteLine("\path(" & Qx(x0 - 4) & "," & Qx(-y0 - 12) & ")(" & Qx(x0 + 4) & "," & Qx(-y0 - 12) & ")%")
                         Else
                             ' The first simple support gets no ground line yet. Its node is kept
                             ' in Istart, and the line is added only if a fixed or rotation-fixed
@@ -89,36 +88,34 @@ Partial Public Class Form1
 
                     Else
                         'Fixed
-                        fw.WriteLine("% Fixed")                  'TS.11.1, TS.27.3
-                        gg.DrawLine(Pens.Black, x0, y0 - 12, x0, y0 + 12) 'TS.4.7
-                        fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 + 12) & ")(" & Qx(x0) & "," & Qx(-y0 - 12) & ")%") 'TS.2.3
+                        fw.WriteLine("% Fixed")
+                        gg.DrawLine(Pens.Black, x0, y0 - 12, x0, y0 + 12)
+                        fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 + 12) & ")(" & Qx(x0) & "," & Qx(-y0 - 12) & ")%")
 
-                        'TS.18.2 - TS.18.6
                         If k = 1 Then
                             'diagonals x 5
                             For j = -2 To 2
                                 ' At the first node the hatch goes left of the wall, elsewhere
                                 ' right. j from -2 to 2 gives five strokes 4 apart, each ending 4
                                 ' higher.
-                                gg.DrawLine(Pens.Black, x0, y0 + j * 4, x0 - 8, y0 + (j - 1) * 4) 'TS.4.6
-                                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - j * 4) & ")(" & Qx(x0 - 8) & "," & Qx(-y0 - (j - 1) * 4) & ")%") 'TS.2.3
+                                gg.DrawLine(Pens.Black, x0, y0 + j * 4, x0 - 8, y0 + (j - 1) * 4)
+                                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - j * 4) & ")(" & Qx(x0 - 8) & "," & Qx(-y0 - (j - 1) * 4) & ")%")
                             Next j
                         Else
-                            'TS.19.2 - TS.19.6
                             'diagonals x 5
                             For j = -2 To 2
-                                gg.DrawLine(Pens.Black, x0, y0 + j * 4, x0 + 8, y0 + (j - 1) * 4) 'TS.4.6
-                                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - j * 4) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - (j - 1) * 4) & ")%") 'TS.2.3
+                                gg.DrawLine(Pens.Black, x0, y0 + j * 4, x0 + 8, y0 + (j - 1) * 4)
+                                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - j * 4) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - (j - 1) * 4) & ")%")
                             Next j
 
                             ' Draws the ground line held back for the first simple support at
                             ' Istart.
                             If Iend = 1 Then
                                 'End support
-                                Dim xk As Single = start + (Istart - 1) * 18  'SG.3.3
+                                Dim xk As Single = start + (Istart - 1) * 18
                                 Dim yk As Single = y
-                                gg.DrawLine(Pens.Black, xk - 4, yk + 12, xk + 4, yk + 12) 'TS.4.5
-                                fw.WriteLine("\path(" & Qx(xk - 4) & "," & Qx(-yk - 12) & ")(" & Qx(xk + 4) & "," & Qx(-yk - 12) & ")%") 'TS.2.3
+                                gg.DrawLine(Pens.Black, xk - 4, yk + 12, xk + 4, yk + 12)
+                                fw.WriteLine("\path(" & Qx(xk - 4) & "," & Qx(-yk - 12) & ")(" & Qx(xk + 4) & "," & Qx(-yk - 12) & ")%")
                             End If
 
                         End If
@@ -129,18 +126,18 @@ Partial Public Class Form1
 
                 Case Else
                     If Iessbc(i + 1) <> 0 Then
-                        fw.WriteLine("% Rotation Fixed")                 'TS.11.1, TS.27.3
-                        gg.DrawLine(Pens.Black, x0 - 2, y0 - 8, x0 - 2, y0 + 8) 'TS.4.8
-                        fw.WriteLine("\path(" & Qx(x0 - 2) & "," & Qx(-y0 + 8) & ")(" & Qx(x0 - 2) & "," & Qx(-y0 - 8) & ")%") 'TS.2.3
-                        gg.DrawLine(Pens.Black, x0 + 2, y0 - 8, x0 + 2, y0 + 8) 'TS.4.8
-                        fw.WriteLine("\path(" & Qx(x0 + 2) & "," & Qx(-y0 + 8) & ")(" & Qx(x0 + 2) & "," & Qx(-y0 - 8) & ")%") 'TS.2.3
+                        fw.WriteLine("% Rotation Fixed")
+                        gg.DrawLine(Pens.Black, x0 - 2, y0 - 8, x0 - 2, y0 + 8)
+                        fw.WriteLine("\path(" & Qx(x0 - 2) & "," & Qx(-y0 + 8) & ")(" & Qx(x0 - 2) & "," & Qx(-y0 - 8) & ")%")
+                        gg.DrawLine(Pens.Black, x0 + 2, y0 - 8, x0 + 2, y0 + 8)
+                        fw.WriteLine("\path(" & Qx(x0 + 2) & "," & Qx(-y0 + 8) & ")(" & Qx(x0 + 2) & "," & Qx(-y0 - 8) & ")%")
 
                         If Iend = 1 Then
                             'End support
-                            Dim xk As Single = start + (Istart - 1) * 18  'SG.3.3
+                            Dim xk As Single = start + (Istart - 1) * 18
                             Dim yk As Single = y
-                            gg.DrawLine(Pens.Black, xk - 4, yk + 12, xk + 4, yk + 12) 'TS.4.5
-                            fw.WriteLine("\path(" & Qx(xk - 4) & "," & Qx(-yk - 12) & ")(" & Qx(xk + 4) & "," & Qx(-yk - 12) & ")%") 'TS.2.3
+                            gg.DrawLine(Pens.Black, xk - 4, yk + 12, xk + 4, yk + 12)
+                            fw.WriteLine("\path(" & Qx(xk - 4) & "," & Qx(-yk - 12) & ")(" & Qx(xk + 4) & "," & Qx(-yk - 12) & ")%")
                         End If
 
                         Iend = 3
@@ -151,51 +148,51 @@ Partial Public Class Form1
             ' reaches y0+36, whatever support the node has.
             If Spring(k) <> 0 Then
                 fw.WriteLine("% Spring")
-                gg.DrawLine(Pens.Black, x0, y0, x0, y0 + 4)     'TS.7.2
-                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0) & ")(" & Qx(x0) & "," & Qx(-y0 - 4) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0, y0 + 4, x0 + 8, y0 + 8)             'TS.7.4
-                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - 4) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - 8) & ")%") 'TS.2.3
+                gg.DrawLine(Pens.Black, x0, y0, x0, y0 + 4)
+                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0) & ")(" & Qx(x0) & "," & Qx(-y0 - 4) & ")%")
+                gg.DrawLine(Pens.Black, x0, y0 + 4, x0 + 8, y0 + 8)
+                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - 4) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - 8) & ")%")
 
-                gg.DrawLine(Pens.Black, x0 + 8, y0 + 8, x0 - 8, y0 + 12) 'TS.7.4
-                fw.WriteLine("\path(" & Qx(x0 + 8) & "," & Qx(-y0 - 8) & ")(" & Qx(x0 - 8) & "," & Qx(-y0 - 12) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0 - 8, y0 + 12, x0 + 8, y0 + 16) 'TS.7.4
-                fw.WriteLine("\path(" & Qx(x0 - 8) & "," & Qx(-y0 - 12) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - 16) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0 + 8, y0 + 16, x0 - 8, y0 + 20) 'TS.7.4
-                fw.WriteLine("\path(" & Qx(x0 + 8) & "," & Qx(-y0 - 16) & ")(" & Qx(x0 - 8) & "," & Qx(-y0 - 20) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0 - 8, y0 + 20, x0, y0 + 24) 'TS.7.4
-                fw.WriteLine("\path(" & Qx(x0 - 8) & "," & Qx(-y0 - 20) & ")(" & Qx(x0) & "," & Qx(-y0 - 24) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0, y0 + 24, x0, y0 + 28) 'TS.7.2
-                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - 24) & ")(" & Qx(x0) & "," & Qx(-y0 - 28) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0 - 8, y0 + 28, x0 + 8, y0 + 28) 'TS.7.6
-                fw.WriteLine("\path(" & Qx(x0 - 8) & "," & Qx(-y0 - 28) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - 28) & ")%") 'TS.2.3
+                gg.DrawLine(Pens.Black, x0 + 8, y0 + 8, x0 - 8, y0 + 12)
+                fw.WriteLine("\path(" & Qx(x0 + 8) & "," & Qx(-y0 - 8) & ")(" & Qx(x0 - 8) & "," & Qx(-y0 - 12) & ")%")
+                gg.DrawLine(Pens.Black, x0 - 8, y0 + 12, x0 + 8, y0 + 16)
+                fw.WriteLine("\path(" & Qx(x0 - 8) & "," & Qx(-y0 - 12) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - 16) & ")%")
+                gg.DrawLine(Pens.Black, x0 + 8, y0 + 16, x0 - 8, y0 + 20)
+                fw.WriteLine("\path(" & Qx(x0 + 8) & "," & Qx(-y0 - 16) & ")(" & Qx(x0 - 8) & "," & Qx(-y0 - 20) & ")%")
+                gg.DrawLine(Pens.Black, x0 - 8, y0 + 20, x0, y0 + 24)
+                fw.WriteLine("\path(" & Qx(x0 - 8) & "," & Qx(-y0 - 20) & ")(" & Qx(x0) & "," & Qx(-y0 - 24) & ")%")
+                gg.DrawLine(Pens.Black, x0, y0 + 24, x0, y0 + 28)
+                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - 24) & ")(" & Qx(x0) & "," & Qx(-y0 - 28) & ")%")
+                gg.DrawLine(Pens.Black, x0 - 8, y0 + 28, x0 + 8, y0 + 28)
+                fw.WriteLine("\path(" & Qx(x0 - 8) & "," & Qx(-y0 - 28) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - 28) & ")%")
 
-                gg.DrawLine(Pens.Black, x0 - 8, y0 + 28, x0 - 4, y0 + 36) 'TS.7.7
-                fw.WriteLine("\path(" & Qx(x0 - 8) & "," & Qx(-y0 - 28) & ")(" & Qx(x0 - 4) & "," & Qx(-y0 - 36) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0 - 4, y0 + 28, x0, y0 + 36) 'TS.7.7
-                fw.WriteLine("\path(" & Qx(x0 - 4) & "," & Qx(-y0 - 28) & ")(" & Qx(x0) & "," & Qx(-y0 - 36) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0, y0 + 28, x0 + 4, y0 + 36)        'TS.7.7
-                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - 28) & ")(" & Qx(x0 + 4) & "," & Qx(-y0 - 36) & ")%") 'TS.2.3
-                gg.DrawLine(Pens.Black, x0 + 4, y0 + 28, x0 + 8, y0 + 36)        'TS.7.7
-                fw.WriteLine("\path(" & Qx(x0 + 4) & "," & Qx(-y0 - 28) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - 36) & ")%") 'TS.2.3
+                gg.DrawLine(Pens.Black, x0 - 8, y0 + 28, x0 - 4, y0 + 36)
+                fw.WriteLine("\path(" & Qx(x0 - 8) & "," & Qx(-y0 - 28) & ")(" & Qx(x0 - 4) & "," & Qx(-y0 - 36) & ")%")
+                gg.DrawLine(Pens.Black, x0 - 4, y0 + 28, x0, y0 + 36)
+                fw.WriteLine("\path(" & Qx(x0 - 4) & "," & Qx(-y0 - 28) & ")(" & Qx(x0) & "," & Qx(-y0 - 36) & ")%")
+                gg.DrawLine(Pens.Black, x0, y0 + 28, x0 + 4, y0 + 36)
+                fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 - 28) & ")(" & Qx(x0 + 4) & "," & Qx(-y0 - 36) & ")%")
+                gg.DrawLine(Pens.Black, x0 + 4, y0 + 28, x0 + 8, y0 + 36)
+                fw.WriteLine("\path(" & Qx(x0 + 4) & "," & Qx(-y0 - 28) & ")(" & Qx(x0 + 8) & "," & Qx(-y0 - 36) & ")%")
 
-                fw.WriteLine("\put(" & Qx(x0 + 12) & "," & Qx(-y0 - 20) & "){{\scriptsize $" & Spring(k) & "$}}%") 'TS.7.9
+                fw.WriteLine("\put(" & Qx(x0 + 12) & "," & Qx(-y0 - 20) & "){{\scriptsize $" & Spring(k) & "$}}%")
             End If
 
             If Hinged(k) <> 0 Then
                 fw.WriteLine("% Hinge")
                 ' White fill goes first to mask the beam line inside the hinge, then the outline
                 ' is drawn on top. The file uses the same order.
-                gg.FillEllipse(Brushes.White, x0 - 4, y0 - 4, 8, 8) 'TS.8.3
-                fw.WriteLine("\whiten\put(" & Qx(x0) & "," & Qx(-y0) & "){\circle{6}}%") 'TS.8.1, TS.8.2
+                gg.FillEllipse(Brushes.White, x0 - 4, y0 - 4, 8, 8)
+                fw.WriteLine("\whiten\put(" & Qx(x0) & "," & Qx(-y0) & "){\circle{6}}%")
 
-                gg.DrawEllipse(Pens.Black, x0 - 4, y0 - 4, 8, 8) 'TS.8.4
-                fw.WriteLine("\put(" & Qx(x0) & "," & Qx(-y0) & "){\circle{6}}%") 'TS.8.1, TS.8.2
+                gg.DrawEllipse(Pens.Black, x0 - 4, y0 - 4, 8, 8)
+                fw.WriteLine("\put(" & Qx(x0) & "," & Qx(-y0) & "){\circle{6}}%")
             End If
 
             If Fc(0, k) <> 0 Then
                 'Shear
                 fw.WriteLine("% Shear Force")
-                fw.WriteLine("\thicklines") 'TS.14.4
+                fw.WriteLine("\thicklines")
                 Dim sign As Single = 1
                 If Fc(0, k) < 0 Then sign = -1
 
@@ -208,28 +205,28 @@ Partial Public Class Form1
                 gg.DrawLine(Pens.Black, x0, y0 - sign * 4, x0, y0 - magjump)
                 fw.WriteLine("\path(" & Qx(x0) & "," & Qx(-y0 + sign * 3 * 4) & ")(" & Qx(x0) & "," & Qx(-y0 + magjump) & ")%")
 
-                gg.DrawLine(Pens.Black, x0, y0 - sign * 4, x0 + 2, y0 - sign * 3 * 4) 'TS.14.1
-                fw.WriteLine("\shadingwithoutoutline") 'TS.14.4, TS.14.3
+                gg.DrawLine(Pens.Black, x0, y0 - sign * 4, x0 + 2, y0 - sign * 3 * 4)
+                fw.WriteLine("\shadingwithoutoutline")
                 fw.WriteLine("\blacken\path(" & Qx(x0) & "," & Qx(-y0 + sign * 4) & ")(" & Qx(x0 + 2) & "," & Qx(-y0 + sign * 3 * 4) _
                              & ")(" & Qx(x0 - 2) & "," & Qx(-y0 + sign * 3 * 4) & ")(" & Qx(x0) & "," & Qx(-y0 + sign * 4) & ")%")
-                gg.DrawLine(Pens.Black, x0, y0 - sign * 4, x0 - 2, y0 - sign * 3 * 4) 'TS.14.1
-                fw.WriteLine("\outlinedshading") 'TS.14.4 TS.14.3
+                gg.DrawLine(Pens.Black, x0, y0 - sign * 4, x0 - 2, y0 - sign * 3 * 4)
+                fw.WriteLine("\outlinedshading")
 
-                fw.WriteLine("\put(" & Qx(x0 + 4) & "," & Qx(-y0 + magjump) & "){{\scriptsize $" & Fc(0, k) & "$}}%") 'TS.14.9
-                fw.WriteLine("\thinlines") 'TS.14.4
+                fw.WriteLine("\put(" & Qx(x0 + 4) & "," & Qx(-y0 + magjump) & "){{\scriptsize $" & Fc(0, k) & "$}}%")
+                fw.WriteLine("\thinlines")
 
             End If
 
             If Fc(1, k) <> 0 Then
                 'moment
                 fw.WriteLine("% Moment")
-                fw.WriteLine("\thicklines") 'TS.15.4
+                fw.WriteLine("\thicklines")
                 ' Abs keeps the radius positive; the sign only picks the arrow end. The largest
                 ' moment gets radius 24.
                 Dim magjump As Single = 24 * Abs(Fc(1, k)) / MMax
 
-                gg.FillEllipse(Brushes.Black, x0 - 2, y0 - 2, 4, 4) 'TS.15.3
-                fw.WriteLine("\blacken\put(" & Qx(x0) & "," & Qx(-y0) & "){\circle{2}}%") 'TS.15.1, TS.15.2
+                gg.FillEllipse(Brushes.Black, x0 - 2, y0 - 2, 4, 4)
+                fw.WriteLine("\blacken\put(" & Qx(x0) & "," & Qx(-y0) & "){\circle{2}}%")
                 ' The rectangle's left edge at x0-magjump/2 and width 2*magjump centre the arc at
                 ' (x0+magjump/2, y0) with radius magjump. The 90° to 270° sweep draws the left
                 ' half. Example: magjump 12 puts the centre at x0+6 and the leftmost point at
@@ -250,15 +247,15 @@ Partial Public Class Form1
 
                 ' The head points in +x at the lower end of the arc for positive moments and at
                 ' the upper end for negative ones.
-                gg.DrawLine(Pens.Black, x0 + magjump / 2, y0 + sign * magjump, x0 + magjump / 2 - 2 * 4, y0 + sign * magjump + sign * 4) 'TS.15.1
-                fw.WriteLine("\shadingwithoutoutline") 'TS.15.4 TS.15.3
+                gg.DrawLine(Pens.Black, x0 + magjump / 2, y0 + sign * magjump, x0 + magjump / 2 - 2 * 4, y0 + sign * magjump + sign * 4)
+                fw.WriteLine("\shadingwithoutoutline")
                 fw.WriteLine("\blacken\path(" & Qx(x0 + magjump / 2) & "," & Qx(-y0 - sign * magjump) & ")(" & Qx(x0 + magjump / 2 - 2 * 4) & "," & Qx(-y0 - sign * magjump - sign * 4) _
                              & ")(" & Qx(x0 + magjump / 2 - 2 * 4) & "," & Qx(-y0 - sign * magjump + sign * 4) & ")(" & Qx(x0 + magjump / 2) & "," & Qx(-y0 - sign * magjump) & ")%")
-                gg.DrawLine(Pens.Black, x0 + magjump / 2, y0 + sign * magjump, x0 + magjump / 2 - 2 * 4, y0 + sign * magjump - sign * 4) 'TS.15.1
-                fw.WriteLine("\outlinedshading") 'TS.15.4 TS.15.3
+                gg.DrawLine(Pens.Black, x0 + magjump / 2, y0 + sign * magjump, x0 + magjump / 2 - 2 * 4, y0 + sign * magjump - sign * 4)
+                fw.WriteLine("\outlinedshading")
 
-                fw.WriteLine("\put(" & Qx(x0 + magjump / 2 + 4) & "," & Qx(-y0 - sign * magjump - sign * 4) & "){{\scriptsize $" & Fc(1, k) & "$}}%") 'TS.15.9
-                fw.WriteLine("\thinlines") 'TS.15.4
+                fw.WriteLine("\put(" & Qx(x0 + magjump / 2 + 4) & "," & Qx(-y0 - sign * magjump - sign * 4) & "){{\scriptsize $" & Fc(1, k) & "$}}%")
+                fw.WriteLine("\thinlines")
 
             End If
 
@@ -271,8 +268,8 @@ Partial Public Class Form1
 
         ' Fd(k) and Rbr(k) belong to the segment from node k to node k+1.
         For k As Integer = 1 To 32
-            Dim x0 As Single = start + (k - 1) * 18  'SG.3.3
-            Dim y0 As Single = y 'SG.3.3
+            Dim x0 As Single = start + (k - 1) * 18
+            Dim y0 As Single = y
 
             'strain diagram
             Dim magjump As Single
@@ -325,7 +322,6 @@ Partial Public Class Form1
 
                 Next k1
 
-                'TS.7
                 magjump = 24 * Fd(k) / DMax
                 ' The top line joins the arrow tails across the segment.
                 gg.DrawLine(Pens.Black, x0 + 18, y0 - sign * 4 - magjump, x0, y0 - sign * 4 - magjump)
@@ -346,16 +342,16 @@ Partial Public Class Form1
 
         Next k
 
-        fw.WriteLine("% End of Structure and BC")    'TS.11.1
+        fw.WriteLine("% End of Structure and BC")
         fw.Close()
 
 
-        fs.WriteLine("\end{picture}")        'TS.5.4 - TS.5.6
+        fs.WriteLine("\end{picture}")
         fs.Close()
 
         Return
 
-    End Sub  'TS.28.1
+    End Sub
 
 
 End Class
