@@ -19,11 +19,9 @@ Partial Public Class Form1
         Dim DispLeft As Single
         Dim MomentLeft As Single
         Dim ShearLeft As Single
-        Dim WhichCurve As Integer
-        Dim Q2 As Single
         Dim Q0 As Single
-        Dim I As Integer
-        Dim J As Integer
+        Dim i As Integer
+        Dim j As Integer
         Dim n As Integer
         Dim i1 As Integer
         Dim LineString As String
@@ -33,7 +31,6 @@ Partial Public Class Form1
         Dim DispLast As Single
         Dim Momentlast As Single
         Dim Shearlast As Single
-        Dim Dispcurve As Single
         Dim Qav As Single
         Dim c4 As Single
         Dim c3 As Single
@@ -114,7 +111,6 @@ Partial Public Class Form1
         Momentlast = 100.0F
         ShearLeft = 20.0F
         Shearlast = 100.0F
-        WhichCurve = 0
         For i = 1 To 32
             ' Nodes carry two DOFs each, so element i reads F(i1) to F(i1 + 3) and shares its
             ' first pair with element i - 1. For i = 3, i1 = 5 and F(5) to F(8) are used.
@@ -189,9 +185,6 @@ Partial Public Class Form1
             ShearLeft = RightPosition
             Shearlast = ShearTop
 
-            WhichCurve = WhichCurve + 1
-            If WhichCurve = 5 Then WhichCurve = 0
-            Dispcurve = ShearTop
             RightPosition = 20.0F + (i - 1) * 18.0F
             MomentTop = CSng(100.0 - m * Sf(2) / MaxMoment)
             If i = 1 Then
@@ -242,7 +235,6 @@ Partial Public Class Form1
                 ' At Q0 = 0 this equals the end value plotted above, so the curve stays
                 ' continuous.
                 MomentTop = CSng(100.0 + m * (Qav * Q0 * Q0 - Sf(1) * Q0 - Sf(2)) / MaxMoment)
-                Q2 = MomentTop
                 gh.DrawLine(blackPen, MomentLeft, Momentlast, RightPosition, MomentTop)
                 momf.WriteLine("\path(" + Qx(MomentLeft) + "," + Qy(-Momentlast) + ")(" + Qx(RightPosition) + "," + Qy(-MomentTop) + ")%")
                 MomentLeft = RightPosition
@@ -260,7 +252,7 @@ Partial Public Class Form1
         gh.DrawLine(Pens.Black, MomentLeft, Momentlast, RightPosition, 100.0F)
         momf.WriteLine("\thinlines")
         momf.WriteLine("\path(" + Qx(MomentLeft) + "," + Qy(-Momentlast) + ")(" + Qx(RightPosition) + "," + Qy(-100.0F) + ")%")
-        MomentTop = CSng(100.0 + m * Sf(4) / Module1.MaxMoment)
+        MomentTop = CSng(100.0 + m * Sf(4) / MaxMoment)
         momf.WriteLine("\put(" + Qx(RightPosition) + "," + Qy(-MomentTop + 8.0F) + "){{\scriptsize $" + CStr(CSng(Sf(4))) + "$}}%")
         gp.DrawLine(Pens.Black, ShearLeft, Shearlast, RightPosition, 100.0F)
         shrf.WriteLine("\thinlines")
