@@ -1,4 +1,3 @@
-Imports System.Drawing.Drawing2D
 Imports System.Math
 
 Partial Public Class Form1

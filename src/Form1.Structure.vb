@@ -1,7 +1,5 @@
-Imports System
 Imports System.Math
 Imports System.IO
-Imports System.Drawing
 
 
 Partial Public Class Form1
@@ -348,8 +346,6 @@ Partial Public Class Form1
 
         fs.WriteLine("\end{picture}")
         fs.Close()
-
-        Return
 
     End Sub
 
